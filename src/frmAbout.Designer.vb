@@ -68,6 +68,9 @@ Partial Class frmAbout
         'frmAbout
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 14)
+        ' The border style comes before the size: Mono takes a caption's height off the client
+        ' area when it changes after ControlBox is turned off.
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.ClientSize = New System.Drawing.Size(370, 135)
         Me.ControlBox = False
         Me.Controls.Add(Me.lblBuild)
@@ -75,7 +78,6 @@ Partial Class frmAbout
         Me.Controls.Add(Me.cmdClose)
         Me.Controls.Add(Me.PictureBox1)
         Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Name = "frmAbout"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "About..."

@@ -58,6 +58,8 @@ Public Class SettingsTests
             oUI.Answer(Sub(oForm)
                            sDescription = CType(oForm, frmAbout).lblDescription.Text
                            sBuild = CType(oForm, frmAbout).lblBuild.Text
+                           Assert.True(oForm.ClientRectangle.Contains(CType(oForm, frmAbout).cmdClose.Bounds))
+                           Assert.InRange(CType(oForm, frmAbout).lblBuild.Top, 0, oForm.ClientSize.Height - 10)
                            UI.Press(oForm, "Close")
                        End Sub)
             oUI.Main.mnuAbout.PerformClick()

@@ -16,6 +16,7 @@ Public Class UI
     Private ReadOnly m_Seen As New List(Of Form)
     Private ReadOnly m_Timer As New Timer With {.Interval = 50}
     Private m_Monitor As Process
+    Private m_Failure As Exception
 
     Public Shared ReadOnly ConfigFile As String = IO.Path.Combine(Application.StartupPath, "config.ini")
 
@@ -75,6 +76,7 @@ Public Class UI
     ''' <summary>
     ''' Each dialog other than the self-closing port detection is logged, then answered from the
     ''' queue, or closed. The answer runs after this tick, so that a dialog it opens is answered too.
+    ''' An answer that fails closes its dialog, and the failure ends the test.
     ''' </summary>
     Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each oForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
@@ -83,7 +85,14 @@ Public Class UI
             Dim oText As FieldInfo = oForm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             Dialogs.Add(oForm.Text & ": " & If(oText Is Nothing, "", CStr(oText.GetValue(oForm))))
             Dim oAnswer As Action(Of Form) = If(m_Answers.Count > 0, m_Answers.Dequeue(), Sub(f) f.Close())
-            oForm.BeginInvoke(oAnswer, oForm)
+            oForm.BeginInvoke(Sub()
+                                  Try
+                                      oAnswer(oForm)
+                                  Catch ex As Exception
+                                      m_Failure = If(m_Failure, ex)
+                                      oForm.Close()
+                                  End Try
+                              End Sub)
         Next
     End Sub
 
@@ -140,7 +149,7 @@ Public Class UI
         StartMonitor(3, Sample(sModel))
         If sModel = "RS300" Then Answer(nDelay.ToString())
         Click(Main.cmdDownload)
-        WaitFor(Function() Not Main.tmrReadData.Enabled AndAlso Application.OpenForms.Count = 1)
+        WaitFor(Function() Not Main.tmrReadData.Enabled AndAlso Application.OpenForms.Cast(Of Form)().All(Function(f) f Is Main Or Not f.Visible))
     End Sub
 
     Public Sub StopMonitor()
@@ -161,6 +170,7 @@ Public Class UI
         StopMonitor()
         m_Timer.Dispose()
         Main.Dispose()
+        If m_Failure IsNot Nothing Then Throw New Exception("A dialog's answer failed", m_Failure)
     End Sub
 
 End Class
