@@ -887,8 +887,9 @@ Public Class frmMain
         Dim sLine As String = Nothing
         Dim font As New Font("Courier New", 10)
         Dim brush As New SolidBrush(Color.Black)
-        ' Mono's printer Graphics draws in points whatever its PageUnit; this maps the hundredths
-        ' of an inch of MarginBounds and the font height onto the page as Windows does.
+        ' Mono's printer Graphics draws in points whatever its PageUnit. This scales the hundredths
+        ' of an inch of MarginBounds and the line height to fit the page as on Windows, so under
+        ' Mono the text also comes out at 72% of its size.
         If Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.Transform = New Drawing2D.Matrix(0.72, 0, 0, 0.72, 0, 0)
         ' This is how many lines fit between the margins. With a 900 unit margin height and a line
         ' height of about 15.6, 900 / 15.6 ≈ 57.7, which the Integer assignment rounds to 58.

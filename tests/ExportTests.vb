@@ -88,7 +88,7 @@ Public Class ExportTests
     ''' </summary>
     <Fact>
     Public Sub Print_PaginatesText()
-        Dim sPdfFolder As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Dim sPdfFolder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         IO.Directory.CreateDirectory(sPdfFolder)
         Dim sBefore As String() = IO.Directory.GetFiles(sPdfFolder)
         Using oUI As New UI()

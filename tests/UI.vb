@@ -163,6 +163,11 @@ Public Class UI
     ''' Closes the program as File > Exit does, answering Yes if it asks, and stops the monitor.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The program closes its dialogs without disposing them. Mono's finalizer of such a form
+        ' reaches into its owner, this main form, and fails once that is disposed.
+        For Each oForm As Form In m_Seen.Union(Application.OpenForms.Cast(Of Form)())
+            GC.SuppressFinalize(oForm)
+        Next
         If Not Main.IsDisposed Then
             AnswerButton("Yes")
             Main.Close()
