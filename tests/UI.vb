@@ -46,11 +46,11 @@ Public Class UI
     End Sub
 
     ''' <summary>
-    ''' The next dialog gets sText in its text box (or file name box) and then its button sButton.
+    ''' The next dialog gets sText in its text box and then its button sButton.
     ''' </summary>
     Public Sub Answer(ByVal sText As String, Optional ByVal sButton As String = "OK")
         Answer(Sub(oForm)
-                   Dim oBox As Control = Find(oForm, Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso c.Text <> ""))
+                   Dim oBox As Control = Find(oForm, Function(c) TypeOf c Is TextBox)
                    oBox.Text = sText
                    Press(oForm, sButton)
                End Sub)
