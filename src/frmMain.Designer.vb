@@ -510,7 +510,7 @@ Partial Class frmMain
         '
         'dlgSave
         '
-        Me.dlgSave.DefaultExt = "*.txt"
+        Me.dlgSave.DefaultExt = "txt"
         Me.dlgSave.Filter = "Text Files|*.txt|All Files|*.*"
         '
         'docPrint

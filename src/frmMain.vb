@@ -52,6 +52,7 @@ Public Class frmMain
             m_CommPort.Open(m_ModemPort, BAUD_RATE(RS_UNIT), 8, Rs232.DataParity.Parity_None, Rs232.DataStopBit.StopBit_1, 4096)
         Catch ex As Exception
             MsgBox("Error Opening Comm Port " & COMM_PORT & ".", MsgBoxStyle.Critical, "Error")
+            Me.tmrReadData.Enabled = False
 
             Exit Sub
         End Try
@@ -236,7 +237,7 @@ Public Class frmMain
         If nExportFormat = 1 Then
 
             'Exports the file to a text document in its current format
-            dlgSave.DefaultExt = "*.txt"
+            dlgSave.DefaultExt = "txt"
             dlgSave.Filter = "Text Files|*.txt|All Files|*.*"
             dlgSave.FileName = "Capture" & Format(DateTime.Today, "yyyyMMdd") & ".txt"
 
@@ -264,7 +265,7 @@ Public Class frmMain
             End If
 
             'Ask where the file is to go and generate it
-            dlgSave.DefaultExt = "*.csv"
+            dlgSave.DefaultExt = "csv"
             dlgSave.Filter = "CSV Files|*.csv|All Files|*.*"
             dlgSave.FileName = "Capture" & Format(DateTime.Today, "yyyyMMdd") & ".csv"
 
@@ -273,15 +274,15 @@ Public Class frmMain
             sFileName = dlgSave.FileName
 
             'Generate the CSV file
+            Dim oStream As StreamWriter = Nothing
             Try
-                Dim oStream As StreamWriter = New StreamWriter(sFileName, False)
+                oStream = New StreamWriter(sFileName, False)
                 Dim data As _ParsedData
 
                 Select Case RS_UNIT
                     Case RS_UNIT_ENUM.RS300
-                        ' IndexOf > 0 does not count a match at position 0. The result only
-                        ' chooses the concentration unit in the column header.
-                        Dim new_rs300 As Boolean = Me.tbOutput.Text.IndexOf("RS300-I") > 0
+                        ' The result only chooses the concentration unit in the column header.
+                        Dim new_rs300 As Boolean = Me.tbOutput.Text.IndexOf("RS300-I") >= 0
 
                         'Determine if the data is of the rs300-I
 
@@ -390,7 +391,7 @@ Public Class frmMain
 
                     Case RS_UNIT_ENUM.RS800
 
-                        Dim new_rs800 As Boolean = Me.tbOutput.Text.IndexOf("RS800-I") > 0
+                        Dim new_rs800 As Boolean = Me.tbOutput.Text.IndexOf("RS800-I") >= 0
 
                         oStream.WriteLine(GenerateCSVLine(Data_GetLine(Me, 0), "", "", "", ""))  'Title
                         oStream.WriteLine(GenerateCSVLine(Data_GetLine(Me, 1), "", "", "", ""))  'Subtitle
@@ -447,6 +448,7 @@ Public Class frmMain
             Catch ex As Exception
                 ' The selected unit sets the CSV layout, so text from another unit usually fails
                 ' here rather than writing a wrong file.
+                If oStream IsNot Nothing Then oStream.Close()
                 MsgBox("Error writing/creating the export file, please check to see if the file is already open and also if the correct RS Unit was selected. ", MsgBoxStyle.Critical, "Error")
                 Exit Sub
             End Try
@@ -887,13 +889,14 @@ Public Class frmMain
         Dim sLine As String = Nothing
         Dim font As New Font("Courier New", 10)
         Dim brush As New SolidBrush(Color.Black)
+        Dim format As New StringFormat
         ' Mono's printer Graphics draws in points whatever its PageUnit. This scales the hundredths
         ' of an inch of MarginBounds and the line height to fit the page as on Windows, so under
         ' Mono the text also comes out at 72% of its size.
         If Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.Transform = New Drawing2D.Matrix(0.72, 0, 0, 0.72, 0, 0)
         ' This is how many lines fit between the margins. With a 900 unit margin height and a line
-        ' height of about 15.6, 900 / 15.6 ≈ 57.7, which the Integer assignment rounds to 58.
-        nPageLineCount = e.MarginBounds.Height / font.GetHeight(e.Graphics)
+        ' height of about 15.6, 900 / 15.6 ≈ 57.7, which Math.Floor cuts to 57 whole lines.
+        nPageLineCount = Math.Floor(e.MarginBounds.Height / font.GetHeight(e.Graphics))
 
         ' The reader is shared across PrintPage calls, so each page continues where the last one
         ' stopped.
@@ -902,7 +905,7 @@ Public Class frmMain
 
             nNewTop = nTop + (nLine * font.GetHeight(e.Graphics))
 
-            e.Graphics.DrawString(sLine, font, brush, nLeft, nNewTop, New StringFormat)
+            e.Graphics.DrawString(sLine, font, brush, nLeft, nNewTop, format)
             nLine = nLine + 1
         End While
         '*****************************************************************************************
@@ -913,6 +916,8 @@ Public Class frmMain
         End If
 
         brush.Dispose()
+        font.Dispose()
+        format.Dispose()
 
     End Sub
 

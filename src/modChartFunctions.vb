@@ -20,9 +20,9 @@ Module modChartFunctions
     Private Sub GenerateChart_RS300(ByRef _frm As frmMain)
 
         Dim bIsInternationalModel As Boolean
-        ' True when "RS300-I" is found past the first character of the output text. It switches
+        ' True when "RS300-I" is found anywhere in the output text. It switches
         ' every unit label, title and axis text below to Bq/m3.
-        bIsInternationalModel = IIf(_frm.tbOutput.Text.IndexOf("RS300-I") > 0, True, False)
+        bIsInternationalModel = IIf(_frm.tbOutput.Text.IndexOf("RS300-I") >= 0, True, False)
         ' Runs before Excel is started, so a False result leaves without creating any workbook.
         If Not GenerateParsedData(RS_UNIT, _frm) Then Exit Sub
         Dim i As Integer
@@ -461,9 +461,9 @@ Module modChartFunctions
     ''' </summary>
     Private Sub GenerateChart_RS800(ByRef _frm As frmMain)
         Dim bIsInternationalModel As Boolean
-        ' True when "RS800-I" is found past the first character of the output text. It switches
+        ' True when "RS800-I" is found anywhere in the output text. It switches
         ' units, temperature scale and titles below.
-        bIsInternationalModel = IIf(_frm.tbOutput.Text.IndexOf("RS800-I") > 0, True, False)
+        bIsInternationalModel = IIf(_frm.tbOutput.Text.IndexOf("RS800-I") >= 0, True, False)
         If Not GenerateParsedData(RS_UNIT, _frm) Then Exit Sub
         Dim i As Integer
         Dim StartRow As Integer

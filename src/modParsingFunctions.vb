@@ -63,7 +63,7 @@ Module modParsingFunctions
         Dim iLineIndex As Integer, iParseLineIndex As Integer
 
         'Flg if we are newer Bq/m3
-        bIsNewModel = (_frm.tbOutput.Text.IndexOf("RS300-I") > 0)
+        bIsNewModel = (_frm.tbOutput.Text.IndexOf("RS300-I") >= 0)
 
         'First Let Make Sure the Section is Valid
         If Not bIsNewModel Then
@@ -209,7 +209,7 @@ Module modParsingFunctions
         Dim iLineIndex As Integer
 
         'Flg if we are newer Bq/m3
-        bIsNewModel = (_frm.tbOutput.Text.IndexOf("RS800-I") > 0)
+        bIsNewModel = (_frm.tbOutput.Text.IndexOf("RS800-I") >= 0)
 
         'First Let Make Sure the Section is Valid
         If Not bIsNewModel Then
@@ -348,9 +348,10 @@ Module modParsingFunctions
             ' Dropping the last CRLF and what follows it leaves the last complete line at the end.
             ' For example, "...\r\nDelay 30\r\nInterval Report" becomes "...\r\nDelay 30".
             sValue = Mid(sValue, 1, InStrRev(sValue, vbCrLf) - 1)
-            ' This keeps only that last line, giving "Delay 30" in the example. If there is no
-            ' CRLF, Mid throws, and the call returns "".
-            sValue = Mid(sValue, InStrRev(sValue, vbCrLf) + 2)
+            ' This keeps only that last line, giving "Delay 30" in the example. A line that is the
+            ' first of the text is kept whole. If there is no CRLF before "Interval Report", the
+            ' Mid above throws, and the call returns "".
+            If InStrRev(sValue, vbCrLf) > 0 Then sValue = Mid(sValue, InStrRev(sValue, vbCrLf) + 2)
             sValue = Trim(sValue)
         Catch ex As Exception
             Return ""
