@@ -76,11 +76,13 @@ Public Class UI
     ''' <summary>
     ''' Each dialog other than the self-closing port detection is logged, then answered from the
     ''' queue, or closed. The answer runs after this tick, so that a dialog it opens is answered too.
-    ''' An answer that fails closes its dialog, and the failure ends the test.
+    ''' An answer that fails closes its dialog, and the failure ends the test. A main form is no
+    ''' dialog: a test that restarts the program inside another's Using has two, and this timer
+    ''' must not close the new one while it loads.
     ''' </summary>
     Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each oForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If oForm Is Main OrElse TypeOf oForm Is frmDetectCOMPort OrElse Not oForm.Visible OrElse m_Seen.Contains(oForm) Then Continue For
+            If TypeOf oForm Is frmMain OrElse TypeOf oForm Is frmDetectCOMPort OrElse Not oForm.Visible OrElse m_Seen.Contains(oForm) Then Continue For
             m_Seen.Add(oForm)
             Dim oText As FieldInfo = oForm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             Dialogs.Add(oForm.Text & ": " & If(oText Is Nothing, "", CStr(oText.GetValue(oForm))))
