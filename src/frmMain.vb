@@ -25,7 +25,7 @@ Public Class frmMain
     ''' </summary>
     Public nExportFormat As Integer
     Private sDownloadedData As String = ""
-    Private bDownloadCompete As Boolean
+    Private bDownloadComplete As Boolean
 
 #Region "Utility Subs"
     ''' <summary>
@@ -38,7 +38,7 @@ Public Class frmMain
         Me.tbOutput.Text = ""
 
         sDownloadedData = ""
-        bDownloadCompete = False
+        bDownloadComplete = False
 
         If RS_UNIT = RS_UNIT_ENUM.RS300 Then
             Dim frmDelay As New frmSetDelay
@@ -85,9 +85,9 @@ Public Class frmMain
     ''' </summary>
     Private Sub SetToolbarButtons(ByVal bDownloading As Boolean)
         cmdDownload.Enabled = Not bDownloading
-        cmdExport.Enabled = Not bDownloading And bDownloadCompete
+        cmdExport.Enabled = Not bDownloading And bDownloadComplete
         cmdClear.Enabled = Not bDownloading
-        cmdPrint.Enabled = Not bDownloading And bDownloadCompete
+        cmdPrint.Enabled = Not bDownloading And bDownloadComplete
         cmdCancel.Enabled = bDownloading
 
     End Sub
@@ -156,7 +156,7 @@ Public Class frmMain
                     Me.tbOutput.Text = ""
 
                     sDownloadedData = ""
-                    bDownloadCompete = False
+                    bDownloadComplete = False
                 End If
 
                 Exit Sub
@@ -183,7 +183,7 @@ Public Class frmMain
         If bFromDownload = True Then
             SetStatus("Download Complete - " & UBound(Split(Me.tbOutput.Text, vbCrLf)) & " Lines Read.")
             MsgBox("Download Complete!", MsgBoxStyle.Information, "BelnoDor Data")
-            bDownloadCompete = True
+            bDownloadComplete = True
             Exit Sub
         End If
     End Sub
@@ -654,9 +654,9 @@ Public Class frmMain
             Else
                 SetStatus("Download Complete - " & UBound(Split(Me.tbOutput.Text, vbCrLf)) & " Lines Read.")
                 MsgBox("Download Complete!", MsgBoxStyle.Information, "BelnoDor Data")
-                bDownloadCompete = True
+                bDownloadComplete = True
             End If
-            ' StopDownload already refreshed the buttons while bDownloadCompete was still False.
+            ' StopDownload already refreshed the buttons while bDownloadComplete was still False.
             ' This second call turns Export and Print on.
             SetToolbarButtons(False)
 
