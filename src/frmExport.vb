@@ -4,10 +4,10 @@ Public Class frmExport
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
 
-        ' Codes: 1 is TXT, 2 is CSV, 3 is Chart. frmParent must be set beforehand.
-        If optExport_TXT.Checked Then frmParent.nExportFormat = 1
-        If optExport_CSV.Checked Then frmParent.nExportFormat = 2
-        If optExport_Chart.Checked Then frmParent.nExportFormat = 3
+        ' frmParent must be set beforehand.
+        If optExport_TXT.Checked Then frmParent.nExportFormat = ExportFormat.TXT
+        If optExport_CSV.Checked Then frmParent.nExportFormat = ExportFormat.CSV
+        If optExport_Chart.Checked Then frmParent.nExportFormat = ExportFormat.CHART
         Close()
     End Sub
 

@@ -20,8 +20,8 @@ Public Class frmMain
     'Delaration for the download
     Private nLines As Integer
     ''' <summary>
-    ''' Set by frmExport through frmParent. 0 means the dialog was cancelled, 1 is text, 2 is CSV
-    ''' and 3 is the chart.
+    ''' Set by frmExport through frmParent to an ExportFormat value. NONE means the dialog was
+    ''' cancelled.
     ''' </summary>
     Public nExportFormat As Integer
     Private sDownloadedData As String = ""
@@ -225,16 +225,16 @@ Public Class frmMain
         End If
 
         ' Reset before the dialog so that closing it without a choice exports nothing.
-        nExportFormat = 0
+        nExportFormat = ExportFormat.NONE
         Dim frmExportFormat As New frmExport
         frmExportFormat.frmParent = Me
         frmExportFormat.ShowDialog()
 
-        If nExportFormat = 0 Then Exit Sub
+        If nExportFormat = ExportFormat.NONE Then Exit Sub
 
         Dim sFileName As String
 
-        If nExportFormat = 1 Then
+        If nExportFormat = ExportFormat.TXT Then
 
             'Exports the file to a text document in its current format
             dlgSave.DefaultExt = "txt"
@@ -257,7 +257,7 @@ Public Class frmMain
                 MsgBox("Error writing to file, please check to see if the file is already open.", MsgBoxStyle.Critical, "Error")
                 Exit Sub
             End Try
-        ElseIf nExportFormat = 2 Then
+        ElseIf nExportFormat = ExportFormat.CSV Then
             ' The CSV rows come from ParsedDataList, so parsing has to succeed before the user is
             ' asked for a file name.
             If Not GenerateParsedData(RS_UNIT, Me) Then
@@ -453,7 +453,7 @@ Public Class frmMain
                 Exit Sub
             End Try
 
-        ElseIf nExportFormat = 3 Then
+        ElseIf nExportFormat = ExportFormat.CHART Then
             GenerateChart(Me)
         End If
 
