@@ -630,7 +630,6 @@ Public Class frmMain
                         bFinished = True
                     End If
                 End If
-                Exit Select
             Case RS_UNIT_ENUM.RS500
                 Dim Tested_By As Integer = InStr(tbOutput.Text, "Copyright  2002")
                 If Tested_By > 0 Then
@@ -638,7 +637,6 @@ Public Class frmMain
                         bFinished = True
                     End If
                 End If
-                Exit Select
         End Select
 
         If bFinished = True Then
