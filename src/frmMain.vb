@@ -631,9 +631,9 @@ Public Class frmMain
                     End If
                 End If
             Case RS_UNIT_ENUM.RS500
-                Dim Tested_By As Integer = InStr(tbOutput.Text, "Copyright  2002")
-                If Tested_By > 0 Then
-                    If Len(Mid(tbOutput.Text, Tested_By)) >= 29 Then
+                Dim Copyright_2002 As Integer = InStr(tbOutput.Text, "Copyright  2002")
+                If Copyright_2002 > 0 Then
+                    If Len(Mid(tbOutput.Text, Copyright_2002)) >= 29 Then
                         bFinished = True
                     End If
                 End If
