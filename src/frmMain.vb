@@ -246,9 +246,8 @@ Public Class frmMain
             sFileName = dlgSave.FileName
 
             Try
-                Dim sOutput As String = tbOutput.Text
                 Dim oStream As StreamWriter = New StreamWriter(sFileName, False)
-                oStream.Write(sOutput)
+                oStream.Write(tbOutput.Text)
                 oStream.Close()
 
                 SetStatus("Export Complete - " & sFileName)
