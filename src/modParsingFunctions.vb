@@ -146,7 +146,7 @@ Module modParsingFunctions
     Private Function GenerateParsedData_RS500(ByRef _frm As frmMain) As Boolean
 
         Dim sLines As Array, sCurrentLine As String
-        Dim bIsValid As Boolean, iLineIndex As Integer
+        Dim bIsInvalid As Boolean, iLineIndex As Integer
         Dim sParams As New System.Collections.ArrayList
         Dim objData As _ParsedData, sLine As String
 
@@ -154,15 +154,14 @@ Module modParsingFunctions
         Dim sSection2 As String = "================================"
         Dim sSection3 As String = "Average [Rn] (pCi/l) ="
 
-        bIsValid = False
+        bIsInvalid = False
 
-        ' bIsValid becomes True when any of the three markers is missing, and True aborts the
-        ' parse.
-        If 0 = InStr(_frm.tbOutput.Text, sSection) Then bIsValid = True
-        If 0 = InStr(_frm.tbOutput.Text, sSection2) Then bIsValid = True
-        If 0 = InStr(_frm.tbOutput.Text, sSection3) Then bIsValid = True
+        ' Any of the three markers missing aborts the parse.
+        If 0 = InStr(_frm.tbOutput.Text, sSection) Then bIsInvalid = True
+        If 0 = InStr(_frm.tbOutput.Text, sSection2) Then bIsInvalid = True
+        If 0 = InStr(_frm.tbOutput.Text, sSection3) Then bIsInvalid = True
 
-        If bIsValid = True Then
+        If bIsInvalid = True Then
             MsgBox("Error parsing data, process not complete.", MsgBoxStyle.Critical, "Export Error")
             Return False
         End If
