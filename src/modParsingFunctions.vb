@@ -111,13 +111,13 @@ Module modParsingFunctions
             ' Columns are fixed and 1-based: 1-3 hour, 6 tamper, 8 B, 10 AC, 13-16 alpha, and 19
             ' to the end of the line for the reading.
             objData.Hour = Mid(sData, 1, 3)
-            objData.Tamper = Mid(sData, 0 + 6, 1)
-            objData.B = Mid(sData, 0 + 8, 1)
-            objData.AlphaCount = Mid(sData, 0 + 10, 1)
+            objData.Tamper = Mid(sData, 6, 1)
+            objData.B = Mid(sData, 8, 1)
+            objData.AlphaCount = Mid(sData, 10, 1)
 
             'Major Difference
-            objData.Alpha = Mid(sData, 0 + 13, 4)
-            objData.pCiL = Mid(sData, 0 + 19)
+            objData.Alpha = Mid(sData, 13, 4)
+            objData.pCiL = Mid(sData, 19)
             ParsedDataList.Add(objData)
 
 
@@ -246,15 +246,15 @@ Module modParsingFunctions
             'Process and Add the Information
             sData = sLines(iLineIndex)
             objData.Hour = Mid(sData, 1, 3)
-            objData.Tamper = Mid(sData, 0 + 6, 1)
-            objData.B = Mid(sData, 0 + 8, 1)
-            objData.AlphaCount = Mid(sData, 0 + 10, 1)
+            objData.Tamper = Mid(sData, 6, 1)
+            objData.B = Mid(sData, 8, 1)
+            objData.AlphaCount = Mid(sData, 10, 1)
 
             'Major Difference
-            objData.pCiL = Mid(sData, 0 + 13, 5)
-            objData.Temp = Trim(Mid(sData, 0 + 19, 4))
-            objData.Humd = Trim(Mid(sData, 0 + 24, 3))
-            objData.Alpha = Trim(Mid(sData, 0 + 28))
+            objData.pCiL = Mid(sData, 13, 5)
+            objData.Temp = Trim(Mid(sData, 19, 4))
+            objData.Humd = Trim(Mid(sData, 24, 3))
+            objData.Alpha = Trim(Mid(sData, 28))
             ParsedDataList.Add(objData)
 
         Next
