@@ -151,15 +151,15 @@ Module modParsingFunctions
         Dim objData As _ParsedData, sLine As String
 
         Dim sSection As String = "                (pCi/l)   Count"
-        Dim sSection2 As String = "================================"
-        Dim sSection3 As String = "Average [Rn] (pCi/l) ="
+        Dim sSectionEnd As String = "================================"
+        Dim sSectionAverage As String = "Average [Rn] (pCi/l) ="
 
         bIsInvalid = False
 
         ' Any of the three markers missing aborts the parse.
         If 0 = InStr(_frm.tbOutput.Text, sSection) Then bIsInvalid = True
-        If 0 = InStr(_frm.tbOutput.Text, sSection2) Then bIsInvalid = True
-        If 0 = InStr(_frm.tbOutput.Text, sSection3) Then bIsInvalid = True
+        If 0 = InStr(_frm.tbOutput.Text, sSectionEnd) Then bIsInvalid = True
+        If 0 = InStr(_frm.tbOutput.Text, sSectionAverage) Then bIsInvalid = True
 
         If bIsInvalid = True Then
             MsgBox("Error parsing data, process not complete.", MsgBoxStyle.Critical, "Export Error")
@@ -170,7 +170,7 @@ Module modParsingFunctions
         sCurrentLine = Mid(_frm.tbOutput.Text, InStr(_frm.tbOutput.Text, sSection))
         ' The block runs from the column header to the "====" line. The "====" line must come
         ' after the header, or Mid gets a negative length and throws.
-        sCurrentLine = Mid(sCurrentLine, 1, InStr(sCurrentLine, sSection2) - 1)
+        sCurrentLine = Mid(sCurrentLine, 1, InStr(sCurrentLine, sSectionEnd) - 1)
         sLines = Split(sCurrentLine, vbCrLf)
 
         ' The summary figures are not reset here, so they keep the values from any earlier RS300
