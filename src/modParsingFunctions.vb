@@ -25,15 +25,14 @@ Module modParsingFunctions
         'For RS500 - Will set the [Rn] Value Based on this:
         'Average [Rn] (pCi/1) = 0.4
         '**************************************************************************
-        Dim sTemp As String, sCurrentValue As String
+        Dim sCurrentValue As String
 
         If 0 = InStr(sText, sSection) Then Exit Sub
-        sTemp = sText
+        sCurrentValue = sText
         ' The captured line starts at the label. sValue must therefore carry the label too, or the
         ' label is lost.
-        sTemp = Mid(sTemp, InStr(sTemp, sSection))
-        sTemp = Mid(sTemp, 1, InStr(sTemp, vbCrLf) - 1)
-        sCurrentValue = sTemp
+        sCurrentValue = Mid(sCurrentValue, InStr(sCurrentValue, sSection))
+        sCurrentValue = Mid(sCurrentValue, 1, InStr(sCurrentValue, vbCrLf) - 1)
 
         'Change the Values
         sText = sText.Replace(sCurrentValue, sValue)
