@@ -41,9 +41,9 @@ Module modParsingFunctions
 
 
     ''' <summary>
-    ''' There is no return type. A unit value outside the enum returns Nothing.
+    ''' A unit value outside the enum returns False.
     ''' </summary>
-    Public Function GenerateParsedData(ByVal nBelnoDorUnit As RS_UNIT_ENUM, ByRef _frm As frmMain)
+    Public Function GenerateParsedData(ByVal nBelnoDorUnit As RS_UNIT_ENUM, ByRef _frm As frmMain) As Boolean
         Select Case nBelnoDorUnit
             Case RS_UNIT_ENUM.RS300
                 Return GenerateParsedData_RS300(_frm)
