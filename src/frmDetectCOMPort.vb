@@ -90,7 +90,7 @@ Public Class frmDetectCOMPort
     ''' <summary>
     ''' Any exception from Open or Close means False.
     ''' </summary>
-    Private Function TestCOMPort(ByVal nCOMPort As Integer, ByVal nBaudRate As Integer)
+    Private Function TestCOMPort(ByVal nCOMPort As Integer, ByVal nBaudRate As Integer) As Boolean
         Try
             m_CommPort.Open(nCOMPort, nBaudRate, 8, Rs232.DataParity.Parity_None, Rs232.DataStopBit.StopBit_1, 4096)
             m_CommPort.Close()
