@@ -64,7 +64,7 @@ Public Class frmDetectCOMPort
     ''' Tries ports 1 to 15, each at 1200 then 9600 baud, stopping at the first that opens. No data
     ''' is exchanged.
     ''' </summary>
-    Private Sub AutoDetect1()
+    Private Sub AutoDetectByOpeningPorts()
         Dim found As Boolean = False
 
         Dim i As Int32 = 1
