@@ -22,7 +22,7 @@ Module modChartFunctions
         Dim bIsInternationalModel As Boolean
         ' True when "RS300-I" is found anywhere in the output text. It switches
         ' every unit label, title and axis text below to Bq/m3.
-        bIsInternationalModel = IIf(_frm.tbOutput.Text.IndexOf("RS300-I") >= 0, True, False)
+        bIsInternationalModel = _frm.tbOutput.Text.IndexOf("RS300-I") >= 0
         ' Runs before Excel is started, so a False result leaves without creating any workbook.
         If Not GenerateParsedData(RS_UNIT, _frm) Then Exit Sub
         Dim i As Integer
@@ -463,7 +463,7 @@ Module modChartFunctions
         Dim bIsInternationalModel As Boolean
         ' True when "RS800-I" is found anywhere in the output text. It switches
         ' units, temperature scale and titles below.
-        bIsInternationalModel = IIf(_frm.tbOutput.Text.IndexOf("RS800-I") >= 0, True, False)
+        bIsInternationalModel = _frm.tbOutput.Text.IndexOf("RS800-I") >= 0
         If Not GenerateParsedData(RS_UNIT, _frm) Then Exit Sub
         Dim i As Integer
         Dim StartRow As Integer
