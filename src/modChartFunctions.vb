@@ -242,7 +242,7 @@ Module modChartFunctions
                 XLAxis.HasMinorGridlines = True
                 ' Starts the hour axis at RS_DELAY. Major lines then fall every 12 hours from it,
                 ' for example 3, 15, 27 for a delay of 3, with minor lines every 2 hours.
-                XLAxis.MinimumScale = CDbl(RS_DELAY)
+                XLAxis.MinimumScale = RS_DELAY
 
                 .Legend.Position = Excel.XlLegendPosition.xlLegendPositionTop
                 .PlotArea.Interior.Color = RGB(255, 255, 255)
